@@ -1,0 +1,10 @@
+Option Strict On
+Option Explicit On
+
+Namespace My
+    Partial Friend Class MyApplication
+        Protected Overrides Sub OnCreateMainForm()
+            Me.MainForm = Global.eModbus.FormMain
+        End Sub
+    End Class
+End Namespace
