@@ -153,7 +153,7 @@ Public Class DialogProfile
             TbName.Focus()
             Return New MapKey("E2", "กรุณาป้อน Name")
         End If
-        If Not Integer.TryParse(TbRows.Text.Trim, ModelChanged.row) OrElse ModelChanged.row < 0 Then
+        If Not Integer.TryParse(TbRows.Text.Trim, ModelChanged.row) OrElse ModelChanged.row < 1 Then
             TbRows.Focus()
             Return New MapKey("E3", "กรุณาป้อน View Rows ซึ่งมีค่ามากกว่า 0")
         End If

@@ -939,7 +939,7 @@ Public Class FormMain
                                     For Each b As String In rval.Split("&"c)
                                         ' The first token seeds bitv and later tokens are ANDed
                                         ' into it.
-                                        If b = rval(0) Then
+                                        If b = rval.Split("&"c)(0) Then
                                             bitv = MyFunction.ReadBit(b, res.Data(idc))
                                         Else
                                             bitv = bitv And MyFunction.ReadBit(b, res.Data(idc))
