@@ -148,7 +148,7 @@ Public Class FormPloter
             ' Saved size and location are applied only when the saved window state is Normal (0)
             ' and both values were stored. Otherwise Windows places the child.
             If Not slave.vWinSt = 0 Then
-            ElseIf IsNothing(slave.vSize) Then
+            ElseIf slave.vSize.IsEmpty Then
             ElseIf IsNothing(slave.vLocation) Then
             Else
                 .Size = slave.vSize
