@@ -100,7 +100,11 @@ Public Class ModbusMaster
             req.Err = ModbusError.Serial_Port_Disconnected
         End Try
 
-        RaiseEvent ModbusResponse(Me, New ModbusResponseEventArgs With {.Response = req})
+        Try
+            RaiseEvent ModbusResponse(Me, New ModbusResponseEventArgs With {.Response = req})
+        Catch ex As Exception
+            Console.WriteLine("ERROR: " & ex.Message)
+        End Try
     End Sub
 
     ''' <summary>
