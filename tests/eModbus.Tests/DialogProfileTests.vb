@@ -1,0 +1,60 @@
+''' <summary>The profile dialog's checks and save, as Save runs them.</summary>
+Public Class DialogProfileTests
+    Private Shared Function KeyOf(result As Object) As String
+        Return CStr(result.GetType().GetProperty("key").GetValue(result))
+    End Function
+
+    ''' <summary>Types View Rows and the first group's rows, then checks the form as Save does.</summary>
+    Private Shared Function Check(dlg As DialogProfile, rows As String, ParamArray registers As String()()) As String
+        dlg.TbRows.Text = rows
+        dlg.DataGrid0.Rows.Clear()
+        For Each r As String() In registers
+            dlg.DataGrid0.Rows.Add(r)
+        Next
+        Return KeyOf(CallPrivate(dlg, "SetModelChanged"))
+    End Function
+
+    <Fact>
+    Public Sub SaveRefusesBadRowsAddressesKeysAndDisplays()
+        Dim dlg As New DialogProfile()
+        dlg.Show()
+        dlg.TbName.Text = "Meter"
+        Try
+            Dim good As String() = {"10", "k1", "First", "u16", "1", "None", "", ""}
+            Assert.Equal("E3", Check(dlg, "0", good))
+            Assert.Equal("O", Check(dlg, "1", good))
+            ' A 32-bit register takes two addresses, so the next one may not start at 11.
+            Assert.Equal("E9", Check(dlg, "1", {"10", "k1", "", "s32L", "1", "None", "", ""}, {"11", "k2", "", "u16", "1", "None", "", ""}))
+            Assert.Equal("E50", Check(dlg, "1", good, {"12", "k1", "", "u16", "1", "None", "", ""}))
+            Assert.Equal("E11", Check(dlg, "1", {"10", "k1", "", "u16", "1", "None", "", "x = OFF"}))
+        Finally
+            dlg.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub EditedProfileSavesAndReopensWithItsRegisters()
+        Dim md As ModelData = MyFunction.ReadModelFile(SaveProfile("Prof" & DateTime.Now.Ticks,
+            Group(3, "Meter", Reg(100, "volt", "u16", 0.1, "V"), Reg(102, "pump", "u16", valDp:=OnOff))))
+        Dim dlg As New DialogProfile With {.ModelChanged = md}
+        dlg.Show()
+        Try
+            Assert.Equal("3", dlg.TbS0.Text)
+            Assert.Equal("0 = OFF; 1 = ON", dlg.DataGrid0.Rows(1).Cells(7).Value)
+            dlg.DataGrid0.Rows(0).Cells(2).Value = "Line voltage"
+            dlg.TbS0.Text = "4"
+            Assert.Equal("O", KeyOf(CallPrivate(dlg, "SetModelChanged")))
+
+            Dim path As String = IO.Path.GetTempFileName()
+            Assert.True(MyFunction.SaveModelFile(path, dlg.ModelChanged))
+            Dim back As ModelData = MyFunction.ReadModelFile(path)
+            Assert.Equal(4, back.data(0).id)
+            Assert.Equal({100US, 3US}, {back.data(0).address, back.data(0).length})
+            Assert.Equal("Line voltage", back.data(0).registers(0).title)
+            Assert.Null(back.data(0).registers(0).val_dp)
+            Assert.Equal({"OFF", "ON"}, back.data(0).registers(1).val_dp.Select(Function(d) d.dp).ToArray())
+        Finally
+            dlg.Close()
+        End Try
+    End Sub
+End Class
