@@ -31,7 +31,6 @@ Public Class ModbusMaster
         Disconnect()
         Try
             Port = New SerialPort(portName, Serial.baudrate, Serial.parity, Serial.data_bits, Serial.stop_bits) With {
-                .ReadTimeout = Serial.timeout,
                 .WriteTimeout = Serial.timeout
             }
             Port.Open()
@@ -64,7 +63,7 @@ Public Class ModbusMaster
     Private Sub Send(taskId As UShort, slaveId As Byte, fn As ModbusFn, request As UShort())
         Dim req As New ModbusData With {.TaskID = taskId, .SlaveID = slaveId, .Fn = fn, .Request = request}
         SyncLock ChainLock
-            Chain = Chain.ContinueWith(Sub(t) Transact(req))
+            Chain = Chain.ContinueWith(Sub(t) Transact(req), TaskScheduler.Default)
         End SyncLock
     End Sub
 
