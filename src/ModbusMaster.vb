@@ -85,9 +85,10 @@ Public Class ModbusMaster
             If IsNothing(port) OrElse Not port.IsOpen Then
                 req.Err = ModbusError.Serial_Port_Disconnected
             Else
+                Dim bytes As Byte() = frame.ToArray()
                 port.DiscardInBuffer()
-                OnDebugging("TX: " & BitConverter.ToString(frame.ToArray()).Replace("-", " "))
-                port.Write(frame.ToArray(), 0, frame.Count)
+                OnDebugging("TX: " & BitConverter.ToString(bytes).Replace("-", " "))
+                port.Write(bytes, 0, bytes.Length)
                 Dim reply As Byte() = ReadReply(port)
                 OnDebugging("RX: " & BitConverter.ToString(reply).Replace("-", " "))
                 req.Err = CheckReply(req, reply)
