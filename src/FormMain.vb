@@ -225,6 +225,7 @@ Public Class FormMain
                 .MySerialSettings = Model.serial,
                 .ScanRate = Model.scanrate,
                 .LogRate = Model.lograte,
+                .LogDelete = Model.log_delete,
                 .PollDelay = Model.poll_delay,
                 .ChartSliding = Model.chart_sliding,
                 .ChartRange = Model.chart_range,
