@@ -893,8 +893,9 @@ Public Class FormMain
             If res.Request(0) >= mbGroup.address Then
                 Dim n As UInt16 = res.Request(0) - mbGroup.address
                 If n < mbGroup.data.Count Then
-                    For i As UInt16 = n To res.Data.Count - 1
-                        mbGroup.data(i) = res.Data(i)
+                    ' Word k of the reply is the group's word n + k, up to the group's end.
+                    For k As Integer = 0 To Math.Min(res.Data.Count, mbGroup.data.Count - n) - 1
+                        mbGroup.data(n + k) = res.Data(k)
                     Next
                 End If
             End If

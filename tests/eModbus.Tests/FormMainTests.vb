@@ -1,7 +1,7 @@
 ''' <summary>
-''' The main window against the stand-in device that tests/run.sh starts: slave 1 holds 100 = 1234,
-''' 101 = &amp;HFFFE, 102-103 = 1, &amp;HFFFF, 104 = 8, 105 = 1, 106 = &amp;H1008, 107 = &amp;H1000,
-''' 110-113 = 0; slave 2 holds 200 = &amp;HFF; slave 9 does not answer.
+''' The main window against the stand-in device that tests/run.sh starts: slaves 1 and 2 hold one
+''' table, 100 = 1234, 101 = &amp;HFFFE, 102-103 = 1, &amp;HFFFF, 104 = 8, 105 = 1, 106 = &amp;H1008,
+''' 107 = &amp;H1000, 110-113 = 0, 200 = &amp;HFF; slave 9 does not answer.
 ''' </summary>
 Public Class FormMainTests
     Private Const Modbus As Integer = 3, Actual As Integer = 4
@@ -16,10 +16,13 @@ Public Class FormMainTests
     <Fact>
     Public Sub PollDecodesEachTypeIntoTableChartEventsAndLog()
         Dim uid As String = "Poll" & DateTime.Now.Ticks
-        Dim f As FormMain = OpenMain(SaveProfile(uid, Slave1(), Group(2, "Slave 2", Reg(200, "status", "h4"))))
+        ' Slave 2's second group starts at the address of slave 1's longer group.
+        Dim f As FormMain = OpenMain(SaveProfile(uid, Slave1(), Group(2, "Slave 2", Reg(200, "status", "h4")),
+                                                 Group(2, "Same start", Reg(100, "volt2", "u16"), Reg(102, "energy2", "s32L"))))
         Try
             Connect(f.ConnectToolStripMenuItem)
-            Assert.True(WaitFor(Function() Cell(f, "status", Actual) <> "" AndAlso f.DataGridViewEvents.Rows.Count > 1))
+            Assert.True(WaitFor(Function() Cell(f, "energy2", Actual) <> "" AndAlso f.DataGridViewEvents.Rows.Count > 1))
+            Assert.Equal({"1234", "-65535"}, {Cell(f, "volt2", Actual), Cell(f, "energy2", Actual)})
             Assert.Equal("123.4 V", Cell(f, "volt", Actual))
             Assert.Equal("1234", Cell(f, "volt", Modbus))
             Assert.Equal("-2", Cell(f, "temp", Actual))
