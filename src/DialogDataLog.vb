@@ -117,7 +117,8 @@ Public Class DialogDataLog
         ' and sets the progress bar maximum.
         If RowsTotal = 0 Then
             Console.WriteLine("Reading total rows...")
-            Dim strCount As String = "SELECT COUNT(Time) FROM " & UID & sqlFilter & " LIMIT 1;"
+            ' The count runs on the table that sqlHeader queries, the log or its event table.
+            Dim strCount As String = sqlHeader.Replace("SELECT rowid, *", "SELECT COUNT(Time)") & sqlFilter & " LIMIT 1;"
             Dim countList As List(Of LogData) = DB.SelectDataOneRow(strCount)
             If IsNothing(countList) OrElse countList.Count < 1 Then
                 MyFunction.ShowError(String.Format("ไม่พบข้อมูลจากไฟล์ฐานข้อมูล: {0} หรือ command error: {1}", DB.Filename, strCount))
@@ -131,12 +132,13 @@ Public Class DialogDataLog
         End If
 
         Dim cnt As Integer = DB.SelectData(strSQL, DataT)
-        If cnt > 0 Then
+        ' An empty page after a full one ends the result; an empty first page means no data.
+        If cnt > 0 OrElse offset > 0 Then
             ' Progress follows the table's row count, not cnt, which is only the size of this
             ' page.
             PbQuery.Value = DataT.Rows.Count
-            ' A full page means more rows may follow, so the next page is read. A shorter page is
-            ' treated as the last one.
+            ' A full page means more rows may follow, so the next page is read. A shorter or empty
+            ' page is treated as the last one.
             If cnt = ROWS_MAX Then
                 offset += ROWS_MAX
                 ReadNextData()

@@ -307,8 +307,9 @@ Public Class SQLiteManager
         For Each g In model.data
             For Each d In g.registers
                 Dim ld As New LogData(d.key, "")
+                ' An h4 value is text such as "0x00ff", so it gets a TEXT column but no event column.
                 If IsNothing(d.val_dp) Then
-                    ld.val_t = "DOUBLE"
+                    ld.val_t = If(d.val_t = "h4", "TEXT", "DOUBLE")
                 Else
                     ld.val_t = "TEXT"
                     ev_cols.Add(ld)

@@ -2,12 +2,13 @@
 Public Class DataLogTests
     Private Shared Function Model(uid As String) As ModelData
         Return New ModelData With {.uid = uid, .data = New List(Of MbGroup) From {
-            Group(1, "", Reg(1, "volt", "u16"), Reg(2, "pump", "u16", valDp:=OnOff))}}
+            Group(1, "", Reg(1, "volt", "u16"), Reg(2, "pump", "u16", valDp:=OnOff), Reg(3, "status", "h4"))}}
     End Function
 
     Private Shared Sub Save(db As SQLiteManager, md As ModelData, pump As String, changed As Boolean)
         md.data(0).registers(0).actual_value = "230.5"
         md.data(0).registers(1).actual_value = pump
+        md.data(0).registers(2).actual_value = "0x00ff"
         Assert.True(db.SaveLog(md, changed))
         ' Time is the key, so two rows need two milliseconds.
         Threading.Thread.Sleep(5)
@@ -32,15 +33,28 @@ Public Class DataLogTests
             Assert.Equal(3, rows())
             Assert.Equal("3 Rows", dlg.LabelProgress.Text)
             Assert.True(dlg.BtnExport.Enabled)
+            Assert.Equal("0x00ff", CType(dlg.DataGridResults.DataSource, DataTable).Rows(0)("status"))
             dlg.CbEventOnly.Checked = True
             dlg.BtnQuery.PerformClick()
             Assert.Equal(2, rows())
+            Assert.Equal("2 Rows", dlg.LabelProgress.Text)
             dlg.CbEventOnly.Checked = False
             dlg.CbCustom.Checked = True
             dlg.TbCustom.Text = "pump='OFF'"
             dlg.BtnQuery.PerformClick()
             Assert.Equal(1, rows())
             Assert.Equal("1 Rows", dlg.LabelProgress.Text)
+
+            ' Exactly one full page: the empty page read after it ends the result.
+            db.Connect()
+            Assert.True(db.InsertUpdateData("WITH RECURSIVE n(i) AS (SELECT 4 UNION ALL SELECT i + 1 FROM n WHERE i < 500) " &
+                                            "INSERT INTO " & md.uid & "(Time) SELECT 'row ' || i FROM n"))
+            db.Disconnect()
+            dlg.CbCustom.Checked = False
+            dlg.BtnQuery.PerformClick()
+            Assert.Equal(500, rows())
+            Assert.Equal("500 Rows", dlg.LabelProgress.Text)
+            Assert.True(dlg.BtnExport.Enabled)
         Finally
             dlg.Close()
         End Try
@@ -53,7 +67,10 @@ Public Class DataLogTests
         db.Connect()
         Try
             Dim count As Func(Of Integer) = Function() db.SelectData("SELECT * FROM " & md.uid).Count
+            ' A table that logged the h4 register as a number is rebuilt with a text column.
+            Assert.True(db.CreateTable(md.uid, {New LogData("volt", "", "DOUBLE"), New LogData("pump", "", "TEXT"), New LogData("status", "", "DOUBLE")}.ToList()))
             Assert.True(db.PrepareLogTable(md))
+            Assert.Equal(GetType(String), db.GetColumnTypes(md.uid).Columns("status").DataType)
             Save(db, md, "ON", True)
             Assert.True(db.PrepareLogTable(md))
             Assert.Equal(1, count())
@@ -61,7 +78,7 @@ Public Class DataLogTests
             md.data(0).registers(0).key = "voltage"
             Assert.True(db.PrepareLogTable(md))
             Assert.Equal(0, count())
-            Assert.Equal({"Time", "voltage", "pump"}, db.GetColumnNames(md.uid))
+            Assert.Equal({"Time", "voltage", "pump", "status"}, db.GetColumnNames(md.uid))
 
             Save(db, md, "ON", True)
             md.log_delete = True
