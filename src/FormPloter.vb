@@ -45,6 +45,7 @@ Public Class FormPloter
     End Sub
 
     Private Sub MB_Stop()
+        Stop_TimerDelay()
         MB.Disconnect()
         UpdateAllSlaveStatus("Not Connected")
         SetConnectToolStripMenuItem("Connect...")
@@ -137,11 +138,16 @@ Public Class FormPloter
 
     Private Sub AddSlave(slave As PlotterData.Slave)
 
-        Dim newCnt As Integer = Me.MdiChildren.Length + 1
+        ' The new child is numbered one above the highest TaskID open, so that no two children
+        ' share a name or a TaskID after one was closed.
+        Dim newCnt As Integer = 1
+        For Each f As Form In Me.MdiChildren
+            Dim child As FormPlotterSlave = f
+            newCnt = Math.Max(newCnt, child.TaskID + 1)
+        Next
         Dim newChildForm As FormPlotterSlave = New FormPlotterSlave()
         With newChildForm
             .Name = "Slave " & newCnt.ToString
-            ' TaskID is the 1-based child count at creation, for example the third window gets 3.
             .TaskID = CUShort(newCnt)
             .Slave = slave
             .MdiParent = Me

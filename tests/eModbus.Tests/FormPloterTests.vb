@@ -62,17 +62,26 @@ Public Class FormPloterTests
             ' File > New adds a window and opens its read definition.
             Define(2, 200, 2, False, 1, True)
             p.NewToolStripMenuItem.PerformClick()
-            Assert.Equal(2, p.MdiChildren.Length)
+            ' With the first window closed, the next one is numbered above the highest still open.
+            Slave(p, 1).Close()
+            Define(1, 10000, 100, True, 5, True)
+            p.NewToolStripMenuItem.PerformClick()
+            Assert.Equal({"Slave 2", "Slave 3"}, p.MdiChildren.Select(Function(c) c.Name).OrderBy(Function(n) n).ToArray())
 
-            Connect(p.ConnectToolStripMenuItem)
+            ' A poll delay of a second leaves the next read pending when Disconnect comes.
+            Connect(p.ConnectToolStripMenuItem, Sub(d) d.TbDelay.Text = "1000")
             Dim first As FormPlotterSlave = Slave(p, 1), second As FormPlotterSlave = Slave(p, 2)
             Assert.True(WaitFor(Function() first.DataGridResults.Rows.Count > 0 AndAlso second.DataGridResults.Rows.Count > 0))
             Assert.Equal({"5", "-1", "300"}, {1, 2, 3}.Select(Function(c) CStr(first.DataGridResults.Rows(0).Cells(c).Value)).ToArray())
             Assert.Equal({"255", "0"}, {1, 2}.Select(Function(c) CStr(second.DataGridResults.Rows(0).Cells(c).Value)).ToArray())
             Assert.Equal(100, first.ChartResult.Series(0).Points.Count)
             Assert.Equal(2, second.ChartResult.Series(0).Points.Count)
+            Dim sent As Integer = first.txCnt + second.txCnt
             p.ConnectToolStripMenuItem.PerformClick()
             Assert.Equal("Connect...", p.ConnectToolStripMenuItem.Text)
+            WaitFor(Function() False, 2)
+            Assert.Equal(sent, first.txCnt + second.txCnt)
+            Assert.Equal({"Not Connected", "Not Connected"}, {first.LabelCommError.Text, second.LabelCommError.Text})
         Finally
             p.Close()
         End Try

@@ -77,10 +77,13 @@ Public Module TestSupport
         Return f
     End Function
 
-    ''' <summary>Connection > Connect..., OK on the dialog with the stand-in's port.</summary>
-    Public Sub Connect(connectItem As ToolStripMenuItem)
+    ''' <summary>Connection > Connect..., OK on the dialog with the stand-in's port, after setup if given.</summary>
+    Public Sub Connect(connectItem As ToolStripMenuItem, Optional setup As Action(Of DialogConnection) = Nothing)
         My.Settings.COM_Port = TestPort
-        WhenShown(Of DialogConnection)(Sub(d) d.OK_Button.PerformClick())
+        WhenShown(Of DialogConnection)(Sub(d)
+                                           setup?.Invoke(d)
+                                           d.OK_Button.PerformClick()
+                                       End Sub)
         connectItem.PerformClick()
         Assert.Equal("Disconnect...", connectItem.Text)
     End Sub
