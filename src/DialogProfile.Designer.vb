@@ -303,6 +303,7 @@ Partial Class DialogProfile
         DataGridViewCellStyle4.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
         Me.DataGrid0.RowsDefaultCellStyle = DataGridViewCellStyle4
         Me.DataGrid0.RowTemplate.Resizable = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.DataGrid0.RowTemplate.Height = 30
         Me.DataGrid0.Size = New System.Drawing.Size(1010, 275)
         Me.DataGrid0.TabIndex = 19
         '

@@ -529,6 +529,8 @@ Public Class DialogProfile
         DGData.RowsDefaultCellStyle = dn
         DGData.RowTemplate.DefaultCellStyle.Alignment = DataGridViewContentAlignment.NotSet
         DGData.RowTemplate.DefaultCellStyle.WrapMode = DataGridViewTriState.[False]
+        ' Tall enough for the cell padding and a line of the font, which the grid needs to draw text.
+        DGData.RowTemplate.Height = 30
         DGData.Size = New Size(1010, 290)
         DGData.TabIndex = 19
         ' The DataGrid0 handlers are shared by every grid and work through sender.
@@ -714,21 +716,24 @@ Public Class DialogProfile
         If cell.ColumnIndex = Col_ValDp Then
             Dim v As String = cell.Value
             If String.IsNullOrEmpty(v) Then v = ""
-            ' Stored as "; "-separated pairs, edited one pair per line, and converted back on OK.
+            ' Stored as "; "-separated pairs, edited one pair per line, and joined back on OK,
+            ' whichever line end the text box gives.
             v = v.Replace("; ", vbCrLf)
             Dim vdp As New DialogTextBox With {.Text = "Editing a value display (one per line):"}
             vdp.LabelExample.Text = "Example: 0 = OFF"
             vdp.TextBoxEditor.Text = v
             If vdp.ShowDialog() = DialogResult.OK Then
-                cell.Value = vdp.TextBoxEditor.Text.Replace(vbCrLf, "; ")
+                ' The edit the double-click opened ends first, so that its text can't overwrite
+                ' the new value.
                 grid.EndEdit()
+                cell.Value = String.Join("; ", vdp.TextBoxEditor.Lines)
             End If
         ElseIf cell.ColumnIndex = Col_ValT Then
             'Editing a ValT (u16, s16, u32, s32)
             Dim dc As New DialogValueTypeEditor With {.Text = "Editing a value display", .ValT = cell.Value}
             If dc.ShowDialog() = DialogResult.OK Then
-                cell.Value = dc.ValT
                 grid.EndEdit()
+                cell.Value = dc.ValT
             End If
         End If
     End Sub
@@ -885,6 +890,8 @@ Public Class DialogProfile
 
         Dim cell As DataGridViewCell = grid.CurrentCell
         Console.WriteLine("CellEndEdit...{0} {1}, {2}", grid.Name, cell.RowIndex, cell.ColumnIndex)
+        ' A row still being the new-row placeholder holds no values yet; Save checks it (E5).
+        If grid.Rows(e.RowIndex).IsNewRow Then Exit Sub
 
         ' Typing only checks against the previous row's address. The length-aware check (E9) runs
         ' at save.

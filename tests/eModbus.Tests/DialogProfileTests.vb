@@ -14,6 +14,14 @@ Public Class DialogProfileTests
         Return KeyOf(CallPrivate(dlg, "SetModelChanged"))
     End Function
 
+    ''' <summary>Double-clicks a cell that is being edited, as the user does, and answers its editor.</summary>
+    Private Shared Sub EditWith(Of T As Form)(grid As DataGridView, row As Integer, col As Integer, answer As Action(Of T))
+        grid.CurrentCell = grid.Rows(row).Cells(col)
+        grid.BeginEdit(False)
+        WhenShown(answer)
+        CallPrivate(grid.FindForm(), "DataGrid0_DoubleClick", grid, EventArgs.Empty)
+    End Sub
+
     <Fact>
     Public Sub SaveRefusesBadRowsAddressesKeysAndDisplays()
         Dim dlg As New DialogProfile()
@@ -42,6 +50,15 @@ Public Class DialogProfileTests
             Assert.Equal("3", dlg.TbS0.Text)
             Assert.Equal("0 = OFF; 1 = ON", dlg.DataGrid0.Rows(1).Cells(7).Value)
             dlg.DataGrid0.Rows(0).Cells(2).Value = "Line voltage"
+            EditWith(Of DialogValueTypeEditor)(dlg.DataGrid0, 0, 3, Sub(d)
+                                                                       d.CbMain.SetItemChecked(3, True)
+                                                                       d.OK_Button.PerformClick()
+                                                                   End Sub)
+            ' The editor may end its lines with a bare line feed.
+            EditWith(Of DialogTextBox)(dlg.DataGrid0, 1, 7, Sub(d)
+                                                               d.TextBoxEditor.Text = "0 = Stop" & vbLf & "1 = Run"
+                                                               d.OK_Button.PerformClick()
+                                                           End Sub)
             dlg.TbS0.Text = "4"
             Assert.Equal("O", KeyOf(CallPrivate(dlg, "SetModelChanged")))
 
@@ -50,9 +67,9 @@ Public Class DialogProfileTests
             Dim back As ModelData = MyFunction.ReadModelFile(path)
             Assert.Equal(4, back.data(0).id)
             Assert.Equal({100US, 3US}, {back.data(0).address, back.data(0).length})
-            Assert.Equal("Line voltage", back.data(0).registers(0).title)
+            Assert.Equal({"Line voltage", "s16"}, {back.data(0).registers(0).title, back.data(0).registers(0).val_t})
             Assert.Null(back.data(0).registers(0).val_dp)
-            Assert.Equal({"OFF", "ON"}, back.data(0).registers(1).val_dp.Select(Function(d) d.dp).ToArray())
+            Assert.Equal({"Stop", "Run"}, back.data(0).registers(1).val_dp.Select(Function(d) d.dp).ToArray())
         Finally
             dlg.Close()
         End Try
