@@ -132,8 +132,8 @@ Public Class DialogProfile
 
     ''' <summary>
     ''' Writes the form into ModelChanged step by step and returns at the first failure. On any
-    ''' error ModelChanged is left partly updated, with uid, name, row and a partial data list
-    ''' already overwritten.
+    ''' error ModelChanged is left partly updated, with uid, name and row already overwritten; its
+    ''' data list is replaced only when every check passes.
     ''' </summary>
     Private Function SetModelChanged() As MapKey
         ' Taken before data is replaced below, so the old registers are still reachable for
@@ -159,7 +159,7 @@ Public Class DialogProfile
         End If
 
         'Read all data from Datagrids
-        ModelChanged.data = New List(Of MbGroup)
+        Dim data As New List(Of MbGroup)
 
         For i As Integer = 0 To TabConReg.TabCount - 1
             Console.WriteLine("Read tab...{0}", i)
@@ -259,11 +259,15 @@ Public Class DialogProfile
                             End If
 
                             'ดึง View Half ของ Model เดิม
-                            If Not IsNothing(ModelOld.data) AndAlso i < ModelOld.data.Count Then
-                                Dim group_old As MbGroup = ModelOld.data.Item(i)
-                                If Not IsNothing(group_old.registers) AndAlso r < group_old.registers.Count Then
-                                    register.view_ct = group_old.registers.Item(r).view_ct
-                                End If
+                            ' Matched by key, which is unique in the profile, so inserted or deleted
+                            ' rows don't move the setting onto another register.
+                            If Not IsNothing(ModelOld.data) Then
+                                For Each group_old As MbGroup In ModelOld.data
+                                    If Not IsNothing(group_old.registers) Then
+                                        Dim reg_old As MbRegister = group_old.registers.Find(Function(x) register.key.Equals(x.key))
+                                        If Not IsNothing(reg_old) Then register.view_ct = reg_old.view_ct
+                                    End If
+                                Next
                             End If
 
                             group.registers.Add(register)
@@ -305,12 +309,12 @@ Public Class DialogProfile
 
                 If tb.Name.StartsWith("TbR") Then group.remarks = tb.Text.Trim
             Next
-            ModelChanged.data.Add(group)
+            data.Add(group)
         Next
 
         'รวบรวม Register จากทุก Group
         Dim registers As New List(Of MbRegister)
-        For Each group As MbGroup In ModelChanged.data
+        For Each group As MbGroup In data
             registers.AddRange(group.registers)
         Next
 
@@ -332,6 +336,7 @@ Public Class DialogProfile
             End If
         End While
 
+        ModelChanged.data = data
         Return New MapKey("O", "Updated")
     End Function
 
@@ -728,6 +733,7 @@ Public Class DialogProfile
                 grid.EndEdit()
                 cell.Value = String.Join("; ", vdp.TextBoxEditor.Lines)
             End If
+            vdp.Dispose()
         ElseIf cell.ColumnIndex = Col_ValT Then
             'Editing a ValT (u16, s16, u32, s32)
             Dim dc As New DialogValueTypeEditor With {.Text = "Editing a value display", .ValT = cell.Value}
@@ -735,6 +741,7 @@ Public Class DialogProfile
                 grid.EndEdit()
                 cell.Value = dc.ValT
             End If
+            dc.Dispose()
         End If
     End Sub
 
@@ -875,8 +882,8 @@ Public Class DialogProfile
                 ' Inserts a blank row above the current row.
                 grid.Rows.Insert(grid.CurrentRow.Index)
             ElseIf item.StartsWith("DeleteRow") Then
-                ' Never removes the grid's last remaining row.
-                If grid.Rows.Count > 1 Then grid.Rows.RemoveAt(grid.CurrentRow.Index)
+                ' Never removes the grid's last remaining row, nor the new-row placeholder.
+                If grid.Rows.Count > 1 AndAlso Not grid.CurrentRow.IsNewRow Then grid.Rows.RemoveAt(grid.CurrentRow.Index)
             ElseIf item.StartsWith("Paste") Then
 
             End If
@@ -904,7 +911,9 @@ Public Class DialogProfile
                 Else
                     If cell.RowIndex > 0 Then
                         Dim l_length As UShort = GetMbLen(grid.Rows.Item(cell.RowIndex - 1).Cells(Col_ValT).Value) '1 or 2
-                        Dim l_address As UShort = Convert.ToUInt16(grid.Rows.Item(cell.RowIndex - 1).Cells(Col_Addr).Value)
+                        ' A previous row without an address sets no lower bound.
+                        Dim l_address As UShort = 0
+                        UShort.TryParse(grid.Rows.Item(cell.RowIndex - 1).Cells(Col_Addr).Value, l_address)
                         If iaddr < l_address Then
                             MyFunction.ShowError(String.Format("กรุณาป้อนตัวเลขค่ามากกว่าหรือเท่ากับ {0} (บรรทัดบน)", l_address))
                             ClearAndFocusCell(grid)
@@ -1051,7 +1060,9 @@ Public Class DialogProfile
     Private Sub BtnRemoveG_Click(sender As Object, e As EventArgs) Handles BtnRemoveG.Click
         ' Only the last tab is removed, which keeps the TabG names consecutive. The button is
         ' disabled at one tab, so TabG0 always stays.
+        Dim tab As TabPage = TabConReg.TabPages(TabConReg.TabPages.Count - 1)
         TabConReg.TabPages.RemoveAt(TabConReg.TabPages.Count - 1)
+        tab.Dispose()
         BtnRemoveG.Enabled = (TabConReg.TabPages.Count > 1)
     End Sub
 

@@ -121,7 +121,8 @@ Public Class DialogValueTypeEditor
     Private Sub DialogValueTypeEditor_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If Not String.IsNullOrEmpty(ValT) Then
             Dim m As ValueType
-            If [Enum].TryParse(ValT, m) Then
+            ' Only a member name counts: the parser also takes numbers and comma lists.
+            If [Enum].TryParse(ValT, m) AndAlso [Enum].IsDefined(GetType(ValueType), ValT) Then
                 CbMain.SetItemChecked(m, True)
             Else
                 If ValT.StartsWith("b") Then
@@ -151,6 +152,7 @@ Public Class DialogValueTypeEditor
                 Else
                     ' Any other non-empty code is taken as a custom format.
                     CbMain.SetItemChecked(ValueType.Custom, True)
+                    TbCustom.Text = ValT
                 End If
             End If
         End If
@@ -160,8 +162,8 @@ Public Class DialogValueTypeEditor
         Console.WriteLine("CbMain_ItemCheck...{0} {1}", e.Index, e.NewValue)
         SelectOne(sender, e)
 
-        GbBits.Enabled = e.Index = ValueType.Bits
-        GbCustom.Enabled = e.Index = ValueType.Custom
+        GbBits.Enabled = e.Index = ValueType.Bits AndAlso e.NewValue = CheckState.Checked
+        GbCustom.Enabled = e.Index = ValueType.Custom AndAlso e.NewValue = CheckState.Checked
     End Sub
 
     Private Sub CbBits_ItemCheck(sender As Object, e As ItemCheckEventArgs) Handles CbBits.ItemCheck

@@ -41,6 +41,45 @@ Public Class DialogProfileTests
     End Sub
 
     <Fact>
+    Public Sub FailedCheckKeepsTheViewOfLaterGroups()
+        Dim hidden As MbRegister = Reg(101, "temp", "s16")
+        hidden.view_ct = False
+        Dim dlg As New DialogProfile With {.ModelChanged = MyFunction.ReadModelFile(SaveProfile("Views" & DateTime.Now.Ticks,
+            Group(1, "G1", Reg(100, "volt", "u16")), Group(1, "G2", hidden)))}
+        dlg.Show()
+        Try
+            ' The first group's missing key stops the check; the next check passes.
+            dlg.DataGrid0.Rows(0).Cells(1).Value = ""
+            Assert.Equal("E6", KeyOf(CallPrivate(dlg, "SetModelChanged")))
+            dlg.DataGrid0.Rows(0).Cells(1).Value = "volt"
+            Assert.Equal("O", KeyOf(CallPrivate(dlg, "SetModelChanged")))
+            Assert.False(dlg.ModelChanged.data(1).registers(0).view_ct)
+        Finally
+            dlg.Close()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub BlankRowsNeitherStopTheNextAddressNorDeletion()
+        Dim dlg As New DialogProfile()
+        dlg.Show()
+        Try
+            dlg.DataGrid0.Rows.Add({"", "k1", "", "u16", "1", "None", "", ""})
+            dlg.DataGrid0.Rows.Add({"5", "k2", "", "u16", "1", "None", "", ""})
+            ' An address typed below a row whose address was cleared.
+            dlg.DataGrid0.CurrentCell = dlg.DataGrid0.Rows(1).Cells(0)
+            CallPrivate(dlg, "DataGrid0_CellEndEdit", dlg.DataGrid0, New DataGridViewCellEventArgs(0, 1))
+            Assert.Equal("5", dlg.DataGrid0.Rows(1).Cells(0).Value)
+            ' Delete Row on the new-row placeholder.
+            dlg.DataGrid0.CurrentCell = dlg.DataGrid0.Rows(2).Cells(0)
+            CallPrivate(dlg, "ContextMenu0_ItemClicked", dlg.ContextMenu0, New ToolStripItemClickedEventArgs(dlg.DeleteRowTool0))
+            Assert.Equal(3, dlg.DataGrid0.Rows.Count)
+        Finally
+            dlg.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub EditedProfileSavesAndReopensWithItsRegisters()
         Dim md As ModelData = MyFunction.ReadModelFile(SaveProfile("Prof" & DateTime.Now.Ticks,
             Group(3, "Meter", Reg(100, "volt", "u16", 0.1, "V"), Reg(102, "pump", "u16", valDp:=OnOff))))
@@ -59,6 +98,14 @@ Public Class DialogProfileTests
                                                                d.TextBoxEditor.Text = "0 = Stop" & vbLf & "1 = Run"
                                                                d.OK_Button.PerformClick()
                                                            End Sub)
+            ' A custom code opens in the custom box.
+            dlg.DataGrid0.Rows(1).Cells(3).Value = "x9"
+            Dim custom As String = Nothing
+            EditWith(Of DialogValueTypeEditor)(dlg.DataGrid0, 1, 3, Sub(d)
+                                                                       custom = d.TbCustom.Text
+                                                                       d.Cancel_Button.PerformClick()
+                                                                   End Sub)
+            Assert.Equal("x9", custom)
             dlg.TbS0.Text = "4"
             Assert.Equal("O", KeyOf(CallPrivate(dlg, "SetModelChanged")))
 
