@@ -11,6 +11,8 @@ Public Class DialogEditRegister
     End Sub
 
     Private Sub DialogEditRegister_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        If TbValue.Enabled = True Then TbValue.Focus()
+        ' The form is not visible yet, so the value box is made the active control instead of
+        ' taking focus.
+        If TbValue.Enabled = True Then Me.ActiveControl = TbValue
     End Sub
 End Class

@@ -50,7 +50,7 @@ Public Class FormMain
 
     ' Counter
     Private txCnt As UInt16 = 0
-    Private errCnt As UInt16 = 0
+    Private errCnt As Integer = 0
     ''' <summary>
     ''' Milliseconds of scheduled delay since the last data log.
     ''' </summary>
@@ -112,6 +112,8 @@ Public Class FormMain
     End Sub
 
     Private Sub FormMain_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        ' Polling stops with the window, however it is closed.
+        MB_Stop()
         Try
             ' Save Application Settings
             My.Settings.Recently = JsonConvert.SerializeObject(RecentFiles, Formatting.Indented)
@@ -316,7 +318,7 @@ Public Class FormMain
         For Each mbGroup As MbGroup In Model.data
             numReg += mbGroup.registers.Count
         Next
-        If numReg < 0 Then Return
+        If numReg < 1 Then Return
 
         NumColGroup = 0
         ' Works out how many column groups are needed, the ceiling of numReg / Model.row. For
@@ -402,6 +404,7 @@ Public Class FormMain
                     If trow = DataGridViewStatus.Rows.Count Then
                         trow = 0
                         tgroup += 1
+                        colStart = ColHeader.Count() * tgroup
                     End If
                 End If
 
@@ -437,8 +440,10 @@ Public Class FormMain
             End While
         Next
 
-        ' Disable remaining cells
-        While trow < DataGridViewStatus.Rows.Count
+        ' Disable remaining cells of the column group the last register ended in. When it ended
+        ' on the last row, the next group starts at row 0 and may not exist.
+        colStart = ColHeader.Count() * tgroup
+        While trow < DataGridViewStatus.Rows.Count AndAlso tgroup < NumColGroup
             For idx As Integer = 0 To ColHeader.Count() - 1
                 With DataGridViewStatus.Rows(trow).Cells(colStart + idx)
                     .Style.BackColor = Color.WhiteSmoke
@@ -754,7 +759,8 @@ Public Class FormMain
     ''' scaler is still 0, the scaler is read instead.
     ''' </summary>
     Private Sub MB_Read()
-        If IsNothing(MB) Then Return
+        ' A profile without groups has nothing to read.
+        If IsNothing(MB) OrElse Model.data.Count = 0 Then Return
         If groupN >= Model.data.Count Then
             groupN = 0
         End If
@@ -772,7 +778,8 @@ Public Class FormMain
         Next
 
         If Not devReading Then
-            txCnt += 1
+            ' The count wraps below 65535, so that it and a write's txCnt + 1 stay nonzero task ids.
+            txCnt = If(txCnt < UInt16.MaxValue - 1, txCnt + 1, 1)
             Console.WriteLine("Reading group {0}", groupN)
             MB.ReadHoldingRegisters(txCnt, Model.data(groupN).id, Model.data(groupN).address, Model.data(groupN).length)
         End If
@@ -889,8 +896,8 @@ Public Class FormMain
                 mbGroup.data = zeros.ToArray()
             End If
 
-            ' Is it ok to set...
-            If res.Request(0) >= mbGroup.address Then
+            ' Is it ok to set... only for the replying slave's groups.
+            If mbGroup.id = res.SlaveID AndAlso res.Request(0) >= mbGroup.address Then
                 Dim n As UInt16 = res.Request(0) - mbGroup.address
                 If n < mbGroup.data.Count Then
                     ' Word k of the reply is the group's word n + k, up to the group's end.
@@ -1242,7 +1249,7 @@ Public Class FormMain
                             ' If Bit
                             Dim curVal As UInt16 = 0
                             For Each p As MbGroup In Model.data
-                                If Not IsNothing(p.data) AndAlso EditReg.address >= p.address Then
+                                If p.id = EditRegID AndAlso Not IsNothing(p.data) AndAlso EditReg.address >= p.address Then
                                     Dim len As UInt16 = EditReg.address - p.address
                                     If len < p.data.Count Then
                                         curVal = p.data(len)

@@ -59,12 +59,69 @@ Public Class FormMainTests
             Assert.True(String.IsNullOrEmpty(Cell(f, "ghost", Actual)))
             ' A scan with a read error is neither charted nor logged.
             Assert.Equal(0, f.ChartRealtime.Series("volt").Points.Count)
+
+            ' A long session: the counters pass 16 bits and polling goes on.
+            For Each name As String In {"txCnt", "errCnt"}
+                Dim counter As Reflection.FieldInfo = GetType(FormMain).GetField(name, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                counter.SetValue(f, Convert.ChangeType(If(name = "txCnt", 65530, 65535), counter.FieldType))
+            Next
+            Assert.True(WaitFor(Function() f.LabelTxCnt.Text Like "TX = #: Err = 6553[7-9]:*"), f.LabelTxCnt.Text)
             f.ConnectToolStripMenuItem.PerformClick()
             Assert.Equal("Connect...", f.ConnectToolStripMenuItem.Text)
         Finally
             f.ExitToolStripMenuItem.PerformClick()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub SlavesAtOneAddressKeepTheirOwnWords()
+        ' Slave 9 never answers, so its word at 104 stays 0 while slave 1's is 8.
+        Dim f As FormMain = OpenMain(SaveProfile("Overlap" & DateTime.Now.Ticks,
+            Group(1, "Slave 1", Reg(104, "alarm", "b3")), Group(9, "Slave 9", Reg(104, "flag", "b5", valDp:=OnOff))))
+        Try
+            Connect(f.ConnectToolStripMenuItem)
+            Assert.True(WaitFor(Function() Cell(f, "alarm", Actual) = "1" AndAlso Not f.LabelTxCnt.Text.Contains("Err = 0:")))
+            Assert.Equal({0US}, f.Model.data(1).data)
+
+            ' A bit written to slave 9 keeps the other bits of slave 9's word.
+            Dim r As MbRegister = f.Model.data(1).registers(0)
+            WhenShown(Of DialogEditRegister)(Sub(d)
+                                                d.CbValue.SelectedItem = "ON"
+                                                d.OK_Button.PerformClick()
+                                                d.Cancel_Button.PerformClick()
+                                            End Sub)
+            CallPrivate(f, "DataGridViewStatus_CellDoubleClick", f.DataGridViewStatus, New DataGridViewCellEventArgs(r.col_id + Actual, r.row_id))
+            Assert.True(WaitFor(Function() f.TbDebug.Text.Contains("TX: 09 06")))
+            Assert.Contains("TX: 09 06 00 68 00 20", f.TbDebug.Text)
+        Finally
+            f.ExitToolStripMenuItem.PerformClick()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub RowsWrapToTheNextColumnGroup()
+        ' With three rows, group B's remark takes the last row and b1 starts the second column group.
+        Dim f As FormMain = OpenMain(Rows(3, SaveProfile("Wrap" & DateTime.Now.Ticks, Group(1, "A", Reg(100, "a1", "u16")), Group(1, "B", Reg(101, "b1", "u16")))))
+        Try
+            Dim b1 As MbRegister = f.Model.data(1).registers(0)
+            Assert.Equal({0, 6}, {b1.row_id, b1.col_id})
+            Assert.Equal({"A", "b1"}, {f.DataGridViewStatus.Rows(0).Cells(2).Value, f.DataGridViewStatus.Rows(0).Cells(7).Value})
+
+            ' A column group filled to its last row keeps its View boxes editable.
+            CallPrivate(f, "OpenModelFile", Rows(2, SaveProfile("Full" & DateTime.Now.Ticks, Group(1, "Only", Reg(100, "volt", "u16")))))
+            Assert.False(f.DataGridViewStatus.Rows(1).Cells(5).ReadOnly)
+        Finally
+            f.Close()
+        End Try
+    End Sub
+
+    ''' <summary>Sets a saved profile's View Rows and returns its path.</summary>
+    Private Shared Function Rows(count As Integer, path As String) As String
+        Dim md As ModelData = MyFunction.ReadModelFile(path)
+        md.row = count
+        Assert.True(MyFunction.SaveModelFile(path, md))
+        Return path
+    End Function
 
     ''' <summary>Double-clicks a register's Actual Value, enters a value and sends it.</summary>
     Private Shared Sub EditRegister(f As FormMain, key As String, fill As Action(Of DialogEditRegister))
