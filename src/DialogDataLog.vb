@@ -123,6 +123,7 @@ Public Class DialogDataLog
             If IsNothing(countList) OrElse countList.Count < 1 Then
                 MyFunction.ShowError(String.Format("ไม่พบข้อมูลจากไฟล์ฐานข้อมูล: {0} หรือ command error: {1}", DB.Filename, strCount))
                 LabelProgress.Text = "N/A"
+                DB.Disconnect()
                 Return
             Else
                 RowsTotal = Convert.ToInt32(countList(0).val)
@@ -159,6 +160,7 @@ Public Class DialogDataLog
         Else
             MyFunction.ShowError(String.Format("ไม่พบข้อมูลจากไฟล์ฐานข้อมูล: {0} หรือ command error: {1}", DB.Filename, strSQL))
             LabelProgress.Text = "N/A"
+            DB.Disconnect()
         End If
 
 
@@ -218,7 +220,8 @@ Public Class DialogDataLog
 
             For i As Integer = 0 To rowsMax
                 For j As Integer = 0 To DataGridResults.Columns.Count - 1
-                    Dim val As String = CStr(DataGridResults.Rows(i).Cells(j).Value)
+                    ' A database null becomes an empty field.
+                    Dim val As String = Convert.ToString(DataGridResults.Rows(i).Cells(j).Value)
                     ' A value that contains a comma is quoted, with any inner quotes doubled. For
                     ' example, a,"b becomes "a,""b". Every value is followed by a comma.
                     If val.Contains(",") Then
@@ -235,6 +238,13 @@ Public Class DialogDataLog
                         sw.Write(sb)
                     Catch ex As Exception
                         Console.WriteLine("ERROR: " & ex.Message)
+                        MyFunction.ShowError("ไม่สามารถบันทึกไฟล์ได้!" & vbCrLf & SaveFileDialog1.FileName & vbCrLf & ex.Message)
+                        ' Closing flushes what is left, which may fail the same way; the file is
+                        ' released either way.
+                        Try
+                            sw.Close()
+                        Catch
+                        End Try
                         Return
                     End Try
                     sb = Nothing

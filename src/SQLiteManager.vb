@@ -17,7 +17,7 @@ Public Class SQLiteManager
     Public Shared ReadOnly COLUMN_RESERVED As String() = {ROW_ID_KEY, TIME_KEY}
     Public ReadOnly Property Connected() As Boolean
         Get
-            Return Conn.State = ConnectionState.Closed
+            Return Conn.State = ConnectionState.Open
         End Get
     End Property
     Public ReadOnly Property Filename() As String
@@ -390,9 +390,9 @@ Public Class SQLiteManager
 
         Dim sql As String = CreateInsertCommand(model.uid, cols)
         ' The event row is written only when eventChanged is True and at least one register has
-        ' val_dp. Both INSERTs run as one command text.
+        ' val_dp besides Time. Both INSERTs run as one command text.
         If eventChanged Then
-            If evcols.Count > 0 Then
+            If evcols.Count > 1 Then
                 sql += CreateInsertCommand(model.uid + EVENT_CHANGED, evcols)
             End If
         End If

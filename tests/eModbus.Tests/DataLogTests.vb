@@ -55,6 +55,15 @@ Public Class DataLogTests
             Assert.Equal(500, rows())
             Assert.Equal("500 Rows", dlg.LabelProgress.Text)
             Assert.True(dlg.BtnExport.Enabled)
+
+            ' Export writes the rows without values as empty fields.
+            Dim csv As String = IO.Path.Combine(IO.Path.GetTempPath(), md.uid & ".csv")
+            dlg.SaveFileDialog1.FileName = csv
+            PressWhenShown("DialogForm", "Save")
+            PressWhenShown("MessageBoxForm", "No")
+            dlg.BtnExport.PerformClick()
+            Assert.Equal(501, IO.File.ReadAllLines(csv).Length)
+            Assert.Contains("500,row 500,,,," & Environment.NewLine, IO.File.ReadAllText(csv))
         Finally
             dlg.Close()
         End Try
@@ -66,6 +75,7 @@ Public Class DataLogTests
         Dim db As New SQLiteManager()
         db.Connect()
         Try
+            Assert.True(db.Connected)
             Dim count As Func(Of Integer) = Function() db.SelectData("SELECT * FROM " & md.uid).Count
             ' A table that logged the h4 register as a number is rebuilt with a text column.
             Assert.True(db.CreateTable(md.uid, {New LogData("volt", "", "DOUBLE"), New LogData("pump", "", "TEXT"), New LogData("status", "", "DOUBLE")}.ToList()))

@@ -39,6 +39,23 @@ Public Module TestSupport
         timer.Start()
     End Sub
 
+    ''' <summary>
+    ''' Presses a button of the first shown form whose type has this name, such as Mono's file
+    ''' dialog ("DialogForm") or message box ("MessageBoxForm"), in the same way as WhenShown.
+    ''' </summary>
+    Public Sub PressWhenShown(formType As String, buttonText As String)
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick,
+            Sub()
+                Dim f As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(x) x.GetType().Name = formType AndAlso x.Visible)
+                If f IsNot Nothing Then
+                    timer.Stop()
+                    f.Controls.OfType(Of Button)().First(Function(b) b.Text = buttonText).PerformClick()
+                End If
+            End Sub
+        timer.Start()
+    End Sub
+
     Public Function CallPrivate(target As Object, name As String, ParamArray args As Object()) As Object
         Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, args)
     End Function
