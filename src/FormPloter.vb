@@ -29,6 +29,11 @@ Public Class FormPloter
         InitSlaves()
     End Sub
 
+    Private Sub FormPloter_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        ' Polling stops with the window, so that no pending read runs on the closed window.
+        If Not IsNothing(MB) Then MB_Stop()
+    End Sub
+
     Private Sub MB_Start()
         MB = New ModbusMaster(Settings.serial)
         AddHandler MB.ModbusResponse, AddressOf MB_Response
@@ -53,9 +58,8 @@ Public Class FormPloter
 
     Private Sub MB_Read()
 
-        ' With no child windows there is nothing to poll, so the connection is closed. This can
-        ' run on the timer's thread, which is why the menu text update in MB_Stop goes through
-        ' Invoke.
+        ' With no child windows there is nothing to poll, so the connection is closed. This runs on
+        ' the window's thread, from Connect or from the timer.
         If Me.MdiChildren.Length = 0 Then
             MB_Stop()
             Exit Sub
@@ -102,10 +106,12 @@ Public Class FormPloter
             RemoveHandler TimerDelay.Elapsed, AddressOf TimerDelay_Elapsed
         End If
         TimerDelay = New System.Timers.Timer(ms)
+        ' Elapsed is raised on the window's thread, where child windows open and close, so that
+        ' slaveCnt and the child list are not used from two threads at once.
+        TimerDelay.SynchronizingObject = Me
 
         AddHandler TimerDelay.Elapsed, AddressOf TimerDelay_Elapsed
-        ' One-shot timer: each elapse triggers exactly one read. Elapsed is raised on a
-        ' thread-pool thread, not the UI thread.
+        ' One-shot timer: each elapse triggers exactly one read.
         TimerDelay.AutoReset = False
         TimerDelay.Enabled = True
         TimerDelay.Start()
@@ -298,6 +304,8 @@ Public Class FormPloter
             Exit Sub
         End If
         Settings = cfg
+        ' Save writes to the file that was opened.
+        Call SaveRecently(f)
         InitSlaves()
     End Sub
 
@@ -369,6 +377,13 @@ Public Class FormPloter
                         nStreamWriter.Write(nStringBuilder)
                     Catch ex As System.Exception
                         Console.WriteLine("ERROR: " & ex.Message)
+                        MyFunction.ShowError("ไม่สามารถบันทึกไฟล์ได้!" & vbNewLine & SaveFileDialog2.FileName & vbNewLine & ex.Message)
+                        ' Closing flushes what is left, which may fail the same way; the file is
+                        ' released either way.
+                        Try
+                            nStreamWriter.Close()
+                        Catch
+                        End Try
                         Exit Sub
                     End Try
 

@@ -4,8 +4,8 @@ Public Class FormPlotterSlave
     Public Const TIME_FORMAT As String = "HH:mm:ss"
     Property Slave As PlotterData.Slave = Nothing
     Property TaskID As UShort = 0
-    Public txCnt As UShort = 0
-    Public errCnt As UShort = 0
+    Public txCnt As Integer = 0
+    Public errCnt As Integer = 0
 
     Private Sub FormPlotterSlave_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.Text = Me.Name

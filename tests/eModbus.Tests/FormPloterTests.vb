@@ -88,6 +88,24 @@ Public Class FormPloterTests
     End Sub
 
     <Fact>
+    Public Sub CountersGoPastSixteenBits()
+        Dim p As FormPloter = OpenPlotter("")
+        Try
+            ' The device refuses a read of 126 registers, so every poll counts an error.
+            Define(1, 0, 126, False, 1, True)
+            p.SlaveDefinitionToolStripMenuItem.PerformClick()
+            Dim s As FormPlotterSlave = p.MdiChildren(0)
+            s.txCnt = 65535
+            s.errCnt = 65535
+            Connect(p.ConnectToolStripMenuItem)
+            Assert.True(WaitFor(Function() s.errCnt > 65536))
+            Assert.Equal("Illegal_Data_Value", s.LabelCommError.Text)
+        Finally
+            p.Close()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SavedLayoutReopensWithEachSlaveDefinition()
         Dim file As String = IO.Path.GetTempFileName()
         Dim p As FormPloter = OpenPlotter("")
@@ -101,10 +119,20 @@ Public Class FormPloterTests
             p.Close()
         End Try
 
+        Dim other As String = IO.Path.GetTempFileName()
+        Dim one As New PlotterData()
+        one.slaves.Add(New PlotterData.Slave(5, 0, 2, False, 1, True))
+        Assert.True(MyFunction.SavePlotterFile(other, one))
+
         Dim q As FormPloter = OpenPlotter(file)
         Try
             Assert.Equal({"1 10000 100 True 5", "3 40 4 False 2"},
                          q.MdiChildren.Cast(Of FormPlotterSlave)().Select(Function(s) $"{s.Slave.id} {s.Slave.address} {s.Slave.length} {s.Slave.signed} {s.Slave.addrDiv}").OrderBy(Function(x) x).ToArray())
+            ' Save after opening another file writes that file and leaves the first.
+            CallPrivate(q, "OpenPlotterFile", other)
+            q.SaveToolStripMenuItem.PerformClick()
+            Assert.Equal(2, MyFunction.ReadPlotterFile(file).slaves.Count)
+            Assert.Equal(other, MyFunction.ReadPlotterFile(other).name)
         Finally
             q.Close()
         End Try
