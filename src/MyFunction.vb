@@ -98,9 +98,9 @@ Module MyFunction
         Console.Write("Saving {0}...", filename)
         Try
             ' With append False, an existing file is truncated.
-            Dim sw As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(filename, append)
-            sw.Write(content)
-            sw.Close()
+            Using sw As IO.StreamWriter = My.Computer.FileSystem.OpenTextFileWriter(filename, append)
+                sw.Write(content)
+            End Using
 
             Console.WriteLine("saved")
             Return True
@@ -130,7 +130,7 @@ Module MyFunction
     ''' </summary>
     Public Function ReadBit(ByVal startBit As Byte, ByVal len As Byte, ByVal readValue As UInt16) As UInt16
         Dim data As UInt16 = &H0
-        Dim m As Byte
+        Dim m As Integer
         For m = 0 To len - 1
             data = data Or (1 << m)
         Next
@@ -147,7 +147,7 @@ Module MyFunction
     ''' </summary>
     Public Function SetBits(ByVal startBit As Byte, ByVal len As Byte, ByVal setValue As UInt16, ByVal currentValue As UInt16) As UInt16
         Dim data As UInt16 = &H0
-        Dim m As Byte
+        Dim m As Integer
         For m = 0 To len - 1
             data = data Or (1 << (startBit + m))
         Next
@@ -170,9 +170,8 @@ Module MyFunction
         Return False
     End Function
     Public Function GetRandom(ByVal Min As Integer, ByVal Max As Integer) As Integer
-        Dim Generator As System.Random = New System.Random()
         ' Max is exclusive, so GetRandom(1, 6) returns 1 to 5.
-        Return Generator.Next(Min, Max)
+        Return rand.Next(Min, Max)
     End Function
     Public Function InRange(ByVal min As Double, ByVal max As Double, ByVal data As Double) As Boolean
         ' Both ends are inclusive.
