@@ -238,13 +238,7 @@ Public Class DialogDataLog
                         sw.Write(sb)
                     Catch ex As Exception
                         Console.WriteLine("ERROR: " & ex.Message)
-                        MyFunction.ShowError("ไม่สามารถบันทึกไฟล์ได้!" & vbCrLf & SaveFileDialog1.FileName & vbCrLf & ex.Message)
-                        ' Closing flushes what is left, which may fail the same way; the file is
-                        ' released either way.
-                        Try
-                            sw.Close()
-                        Catch
-                        End Try
+                        MyFunction.ShowWriteError(SaveFileDialog1.FileName, ex, sw)
                         Return
                     End Try
                     sb = Nothing

@@ -377,13 +377,7 @@ Public Class FormPloter
                         nStreamWriter.Write(nStringBuilder)
                     Catch ex As System.Exception
                         Console.WriteLine("ERROR: " & ex.Message)
-                        MyFunction.ShowError("ไม่สามารถบันทึกไฟล์ได้!" & vbNewLine & SaveFileDialog2.FileName & vbNewLine & ex.Message)
-                        ' Closing flushes what is left, which may fail the same way; the file is
-                        ' released either way.
-                        Try
-                            nStreamWriter.Close()
-                        Catch
-                        End Try
+                        MyFunction.ShowWriteError(SaveFileDialog2.FileName, ex, nStreamWriter)
                         Exit Sub
                     End Try
 

@@ -10,6 +10,17 @@ Module MyFunction
     Public Sub ShowAlert(ByVal err As String)
         MsgBox(err, MsgBoxStyle.Information, "แจ้งเตือน")
     End Sub
+    ''' <summary>
+    ''' Tells that writing the file failed and closes its writer. Closing flushes what is left,
+    ''' which may fail the same way; the file is released either way.
+    ''' </summary>
+    Public Sub ShowWriteError(ByVal filename As String, ByVal ex As Exception, ByVal sw As IO.StreamWriter)
+        ShowError("ไม่สามารถบันทึกไฟล์ได้!" & vbCrLf & filename & vbCrLf & ex.Message)
+        Try
+            sw.Close()
+        Catch
+        End Try
+    End Sub
     Public Function ShowConfirm(ByVal msg As String) As MsgBoxResult
         Return MsgBox(msg, MsgBoxStyle.Information Or MsgBoxStyle.YesNo, "ยืนยันเพื่อดำเนินการต่อไป")
     End Function
