@@ -84,13 +84,7 @@ Public Class FormMainTests
             Assert.Equal({0US}, f.Model.data(1).data)
 
             ' A bit written to slave 9 keeps the other bits of slave 9's word.
-            Dim r As MbRegister = f.Model.data(1).registers(0)
-            WhenShown(Of DialogEditRegister)(Sub(d)
-                                                d.CbValue.SelectedItem = "ON"
-                                                d.OK_Button.PerformClick()
-                                                d.Cancel_Button.PerformClick()
-                                            End Sub)
-            CallPrivate(f, "DataGridViewStatus_CellDoubleClick", f.DataGridViewStatus, New DataGridViewCellEventArgs(r.col_id + Actual, r.row_id))
+            EditRegister(f, "flag", Sub(d) d.CbValue.SelectedItem = "ON", cancelAfter:=True)
             Assert.True(WaitFor(Function() f.TbDebug.Text.Contains("TX: 09 06")))
             Assert.Contains("TX: 09 06 00 68 00 20", f.TbDebug.Text)
         Finally
@@ -123,12 +117,16 @@ Public Class FormMainTests
         Return path
     End Function
 
-    ''' <summary>Double-clicks a register's Actual Value, enters a value and sends it.</summary>
-    Private Shared Sub EditRegister(f As FormMain, key As String, fill As Action(Of DialogEditRegister))
+    ''' <summary>
+    ''' Double-clicks a register's Actual Value, enters a value and sends it; closes the dialog
+    ''' right after when no reply will close it.
+    ''' </summary>
+    Private Shared Sub EditRegister(f As FormMain, key As String, fill As Action(Of DialogEditRegister), Optional cancelAfter As Boolean = False)
         Dim r As MbRegister = f.Model.data.SelectMany(Function(g) g.registers).First(Function(x) x.key = key)
         WhenShown(Of DialogEditRegister)(Sub(d)
                                             fill(d)
                                             d.OK_Button.PerformClick()
+                                            If cancelAfter Then d.Cancel_Button.PerformClick()
                                         End Sub)
         CallPrivate(f, "DataGridViewStatus_CellDoubleClick", f.DataGridViewStatus, New DataGridViewCellEventArgs(r.col_id + Actual, r.row_id))
     End Sub
