@@ -84,15 +84,15 @@ Public Class SQLiteManager
     Public Function CreateInsertCommand(ByVal table As String, ByVal results As List(Of LogData)) As String
         Dim keyStr As String = "(["
         Dim valStr As String = "('"
-        Dim _notf_first As Boolean = False
+        Dim notFirst As Boolean = False
         For Each d In results
-            If _notf_first Then
+            If notFirst Then
                 keyStr += "], ["
                 valStr += "', '"
             End If
             keyStr += d.key
             valStr += Replace(CStr(d.val), "'", "''")
-            _notf_first = True
+            notFirst = True
         Next
         keyStr += "])"
         valStr += "')"
@@ -105,13 +105,13 @@ Public Class SQLiteManager
     ''' </summary>
     Public Function CreateUpdateCommand(ByVal table As String, ByVal results As List(Of LogData), ByVal conditions As String) As String
         Dim valStr As String = "["
-        Dim _notf_first As Boolean = False
+        Dim notFirst As Boolean = False
         For Each d In results
-            If _notf_first Then
+            If notFirst Then
                 valStr += "', ["
             End If
             valStr += d.key + "]='" + Replace(CStr(d.val), "'", "''")
-            _notf_first = True
+            notFirst = True
         Next
         valStr += "'"
         If String.IsNullOrEmpty(conditions) Then
@@ -138,7 +138,7 @@ Public Class SQLiteManager
                     Dim t As Type = rd(i).GetType
                     Dim l As LogData = New LogData() With {.key = rd.GetName(i), .val_t = t.Name}
                     If l.val_t.Equals("DateTime") Then
-                        l.val = Convert.ToDateTime(rd(i)).ToString("yyyy-MM-dd HH:mm:ss.fff")
+                        l.val = Convert.ToDateTime(rd(i)).ToString(FormMain.DATETIME_FORMAT)
                     Else
                         l.val = CTypeDynamic(rd(i), t)
                     End If
@@ -272,17 +272,17 @@ Public Class SQLiteManager
             Console.WriteLine("Checking data field...{0} = {1}", acolNames.Count, cols.Count)
             ' log_delete True forces a drop and recreate even when the layout matches, and the
             ' stored rows are lost.
-            Dim tableChanged As Boolean = acolNames.Count = cols.Count AndAlso Not model.log_delete
-            If tableChanged Then
+            Dim tableMatches As Boolean = acolNames.Count = cols.Count AndAlso Not model.log_delete
+            If tableMatches Then
                 For i As Integer = 0 To acolNames.Count - 1
                     If Not cols(i).key.Equals(acolNames(i)) Then
-                        tableChanged = False
+                        tableMatches = False
                         Console.WriteLine("key '{0}' don't match!", cols(i).key)
                         Exit For
                     End If
                 Next
             End If
-            If Not tableChanged Then
+            If Not tableMatches Then
                 ' DeleteTable also drops the event table, so its history goes as well.
                 If DeleteTable(model.uid) Then
                     Console.WriteLine("Table is removed.")
@@ -326,34 +326,34 @@ Public Class SQLiteManager
                 dt.Columns.Remove(TIME_KEY)
                 ' Columns are matched by position, so reordering registers drops and recreates
                 ' both tables.
-                Dim tableChanged As Boolean = dt.Columns.Count = cols.Count AndAlso Not model.log_delete
-                If tableChanged Then
+                Dim tableMatches As Boolean = dt.Columns.Count = cols.Count AndAlso Not model.log_delete
+                If tableMatches Then
                     For i As Integer = 0 To dt.Columns.Count - 1
                         Dim c As DataColumn = dt.Columns(i)
                         Dim d As LogData = cols(i)
                         Console.WriteLine("[{0}] {1} {2}", i, c.ColumnName, c.DataType.Name)
                         If d.val_t.Equals("TEXT") Then
                             If Not c.DataType.Equals(GetType(String)) Then
-                                tableChanged = False
+                                tableMatches = False
                                 Console.WriteLine("Column type '{0}' don't match!", cols(i).val_t)
                                 Exit For
                             End If
                         Else
                             If Not c.DataType.Equals(GetType(Double)) Then
-                                tableChanged = False
+                                tableMatches = False
                                 Console.WriteLine("Column type '{0}' don't match!", cols(i).val_t)
                                 Exit For
                             End If
                         End If
 
                         If Not c.ColumnName.Equals(d.key) Then
-                            tableChanged = False
+                            tableMatches = False
                             Console.WriteLine("key '{0}' don't match!", cols(i).key)
                             Exit For
                         End If
                     Next
                 End If
-                If Not tableChanged Then
+                If Not tableMatches Then
                     If DeleteTable(model.uid) Then
                         Console.WriteLine("Table is removed.")
                     End If
@@ -373,7 +373,7 @@ Public Class SQLiteManager
     Public Function SaveLog(ByVal model As ModelData, ByVal eventChanged As Boolean) As Boolean
         Console.WriteLine("Saving...")
         Dim cols As New List(Of LogData) From {
-            New LogData(TIME_KEY, DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss.fff"))
+            New LogData(TIME_KEY, DateTime.Now.ToString(FormMain.DATETIME_FORMAT))
             }
         Dim evcols As New List(Of LogData) From {
             cols(0)
