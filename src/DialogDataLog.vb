@@ -34,16 +34,16 @@ Public Class DialogDataLog
     ''' </summary>
     Private Function ReadDateTimeString(picker As DateTimePicker) As String
         Dim culture As CultureInfo = New CultureInfo("en-US")
-        Return Convert.ToDateTime(picker.Value, culture).ToString("yyyy-MM-dd HH:mm:ss.fff", culture)
+        Return picker.Value.ToString(FormMain.DATETIME_FORMAT, culture)
     End Function
 
     Private Sub BtnQuery_Click(sender As Object, e As EventArgs) Handles BtnQuery.Click
 
-        Console.WriteLine("Start Query at {0}", Date.Now.ToString("yyyy-MM-dd HH:mm:ss.fff"))
+        Console.WriteLine("Start Query at {0}", Date.Now.ToString(FormMain.DATETIME_FORMAT))
         ' UID forms the table name, so it must be set before a query runs.
         sqlHeader = "SELECT rowid, * FROM " & UID
         If CbEventOnly.Checked Then
-            sqlHeader &= "_event_changed"
+            sqlHeader &= SQLiteManager.EVENT_CHANGED
         End If
 
         sqlFilter = ""
@@ -103,7 +103,7 @@ Public Class DialogDataLog
 
     Private Sub DataGridResults_DataBindingComplete(sender As Object, e As DataGridViewBindingCompleteEventArgs) Handles DataGridResults.DataBindingComplete
         Console.WriteLine("DataGridResults_DataBindingComplete...")
-        Console.WriteLine("Complete Query at {0}", Date.Now.ToString("yyyy-MM-dd HH:mm:ss.fff"))
+        Console.WriteLine("Complete Query at {0}", Date.Now.ToString(FormMain.DATETIME_FORMAT))
 
     End Sub
 
@@ -178,7 +178,7 @@ Public Class DialogDataLog
 
     Private Sub DataGridResults_ColumnAdded(sender As Object, e As DataGridViewColumnEventArgs) Handles DataGridResults.ColumnAdded
         Console.WriteLine("DataGridResults_ColumnAdded...{0} {1} {2}", e.Column.DataPropertyName, e.Column.Width, e.Column.FillWeight)
-        If e.Column.DataPropertyName.Equals("Time") Then
+        If e.Column.DataPropertyName.Equals(SQLiteManager.TIME_KEY) Then
             e.Column.Width = 180
         End If
     End Sub
@@ -241,15 +241,12 @@ Public Class DialogDataLog
                         MyFunction.ShowWriteError(SaveFileDialog1.FileName, ex, sw)
                         Return
                     End Try
-                    sb = Nothing
                     sb = New StringBuilder()
                     Console.WriteLine("saved {0} rows", i)
                 End If
             Next
 
             sw.Close()
-            sw = Nothing
-            sb = Nothing
             PbQuery.Value = PbQuery.Maximum
 
             Dim ret As MsgBoxResult = MyFunction.ShowConfirm("บันทึกไฟล์สำเร็จ: " & SaveFileDialog1.FileName & vbCrLf & vbCrLf & "คุณต้องการเปิดไฟล์หรือไม่?")

@@ -3,7 +3,6 @@ Imports System.ComponentModel
 Imports System.IO
 Imports System.Text
 Imports System.Timers
-Imports System.Windows.Forms.VisualStyles.VisualStyleElement
 
 Public Class FormPloter
 
@@ -337,10 +336,10 @@ Public Class FormPloter
 
     Private Sub CSVBuilderFromTable()
 
-        Dim activeChatForm As FormPlotterSlave = Me.ActiveMdiChild
-        If IsNothing(activeChatForm) Then Exit Sub
+        Dim activeSlave As FormPlotterSlave = Me.ActiveMdiChild
+        If IsNothing(activeSlave) Then Exit Sub
 
-        Dim myDataGrid As DataGridView = activeChatForm.DataGridResults
+        Dim myDataGrid As DataGridView = activeSlave.DataGridResults
 
         Dim nMaxLimitRows As Integer = 500
         Dim nFieldName As New List(Of String)
@@ -352,7 +351,7 @@ Public Class FormPloter
         nStringBuilder.Append(Environment.NewLine)
         ' The name is only defaulted once, so later exports offer the last chosen file.
         If String.IsNullOrEmpty(SaveFileDialog2.FileName) Then
-            SaveFileDialog2.FileName = activeChatForm.Name
+            SaveFileDialog2.FileName = activeSlave.Name
         End If
 
         If SaveFileDialog2.ShowDialog() = DialogResult.OK Then
@@ -361,12 +360,12 @@ Public Class FormPloter
             For i As Integer = 0 To nRowsCount
                 For ii As Integer = 0 To myDataGrid.Columns.Count - 1
 
-                    Dim aa As String = myDataGrid.Rows(i).Cells(ii).Value
+                    Dim val As String = myDataGrid.Rows(i).Cells(ii).Value
 
                     ' A value containing a comma is quoted so that it stays one field. Every cell,
                     ' including the last, is followed by a comma.
-                    If aa.Contains(",") Then aa = """" & aa & """"
-                    nStringBuilder.Append(aa & ",")
+                    If val.Contains(",") Then val = """" & val & """"
+                    nStringBuilder.Append(val & ",")
                 Next
                 nStringBuilder.Append(Environment.NewLine)
                 ' The buffer is flushed every 500 rows and at the last row. Because 0 Mod 500 = 0,
@@ -381,15 +380,12 @@ Public Class FormPloter
                         Exit Sub
                     End Try
 
-                    nStringBuilder = Nothing
                     nStringBuilder = New StringBuilder()
                     Console.WriteLine("saved {0} rows", i)
 
                 End If
             Next
             nStreamWriter.Close()
-            nStreamWriter = Nothing
-            nStringBuilder = Nothing
 
             Dim ans = MyFunction.ShowConfirm("บันทึกไฟล์สำเร็จ: " & SaveFileDialog2.FileName & vbNewLine & vbNewLine & "คุณต้องการเปิดไฟล์หรือไม่?")
             If ans = MsgBoxResult.Yes Then
