@@ -1,6 +1,6 @@
 Public Class DialogProfile
 
-#Region "Class memebers"
+#Region "Class members"
     ''' <summary>
     ''' Stays Cancel until a save is attempted. FormClosing copies it to DialogResult.
     ''' </summary>
@@ -11,7 +11,7 @@ Public Class DialogProfile
 
     ''' <summary>
     ''' These indexes must match the column order in both the designer grid and AddGroup.
-    ''' SetModelChanged and InitialWithModel use the same order with literal indexes.
+    ''' InitialWithModel builds its rows in the same order.
     ''' </summary>
     Private Const Col_Addr As Integer = 0
     Private Const Col_Key As Integer = 1
@@ -184,48 +184,48 @@ Public Class DialogProfile
                         For r As Integer = 0 To grid.Rows.Count - 2 'Ignore last empty row
                             Dim row As DataGridViewRow = grid.Rows(r)
                             Dim register As New MbRegister
-                            'التحقق จาก Address ต้องมาก่อน
-                            If Not UShort.TryParse(row.Cells(0).Value, register.address) Then
-                                grid.CurrentCell = row.Cells(0)
+                            'ตรวจ Address ต้องมาก่อน
+                            If Not UShort.TryParse(row.Cells(Col_Addr).Value, register.address) Then
+                                grid.CurrentCell = row.Cells(Col_Addr)
                                 Return New MapKey("E5", "กรุณาป้อน Address ค่าระหว่าง 0 ~ 65535")
                             End If
 
                             'ข้อความใน db column
-                            register.key = row.Cells(1).Value
+                            register.key = row.Cells(Col_Key).Value
                             If String.IsNullOrEmpty(register.key) Then
-                                grid.CurrentCell = row.Cells(1)
+                                grid.CurrentCell = row.Cells(Col_Key)
                                 Return New MapKey("E6", "กรุณาป้อน Key")
                             End If
 
                             'ดึง Title
-                            register.title = row.Cells(2).Value
+                            register.title = row.Cells(Col_Title).Value
 
                             'ดึง Value Type
-                            register.val_t = row.Cells(3).Value
+                            register.val_t = row.Cells(Col_ValT).Value
 
                             'ดึง GAIN ก่อน Unit
-                            If Not Double.TryParse(row.Cells(4).Value, register.gain) OrElse register.gain = 0 Then
-                                grid.CurrentCell = row.Cells(4)
+                            If Not Double.TryParse(row.Cells(Col_Gain).Value, register.gain) OrElse register.gain = 0 Then
+                                grid.CurrentCell = row.Cells(Col_Gain)
                                 ' The cell is reset to 1 so the user sees a valid value, but the
                                 ' save still stops with E7.
-                                row.Cells(4).Value = 1
+                                row.Cells(Col_Gain).Value = 1
                                 Return New MapKey("E7", "กรุณาป้อน Gain ซึ่งเป็นตัวเลขทศนิยมไม่เท่ากับ 0")
                             End If
 
                             'ดึง Fn_Cv
-                            If Not System.Enum.TryParse(row.Cells(5).Value, register.fn_cv) Then
+                            If Not System.Enum.TryParse(row.Cells(Col_FnCV).Value, register.fn_cv) Then
                                 ' The cell text must be a FnConvert member name. The combo items
                                 ' "None", "IntronicTemp" and "PM3P" are what make that possible.
-                                grid.CurrentCell = row.Cells(5)
+                                grid.CurrentCell = row.Cells(Col_FnCV)
                                 Return New MapKey("E0", "ไม่สามารถแปลงค่า FnConvert ได้")
                             End If
 
                             'ดึง Units
-                            register.unit = row.Cells(6).Value
+                            register.unit = row.Cells(Col_Unit).Value
 
                             'ดึง รายละเอียดแสดงผล
                             register.val_dp = New List(Of MbValDp)
-                            Dim dp As String = row.Cells(7).Value
+                            Dim dp As String = row.Cells(Col_ValDp).Value
                             If Not String.IsNullOrEmpty(dp) Then
                                 ' Value Display is "num = text" pairs split on ";". "0 = Cool; 1 =
                                 ' Heat" gives (0, Cool) and (1, Heat). Pieces without exactly one
@@ -381,7 +381,7 @@ Public Class DialogProfile
                 If tb.Name.StartsWith("TbR") Then tb.Text = group.remarks.ToString
             Next
 
-            'بัง DataGridView และเพิ่ม แถวใน Data
+            'เติม DataGridView และเพิ่ม แถวใน Data
             For Each innerGroup As GroupBox In tab.Controls.OfType(Of GroupBox)()
                 For Each grid As DataGridView In innerGroup.Controls.OfType(Of DataGridView)()
                     Console.WriteLine("DataGridView...{0}", grid.Name)
@@ -393,8 +393,8 @@ Public Class DialogProfile
                             If Not IsNothing(mr.val_dp) Then
                                 Dim isSep As Boolean = False
                                 For Each dp As MbValDp In mr.val_dp
-                                    If isSep Then kv(7) &= "; "
-                                    kv(7) &= dp.val.ToString & " = " & dp.dp
+                                    If isSep Then kv(Col_ValDp) &= "; "
+                                    kv(Col_ValDp) &= dp.val.ToString & " = " & dp.dp
                                     isSep = True
                                 Next
                             End If
@@ -629,7 +629,6 @@ Public Class DialogProfile
         Col1.SortMode = DataGridViewColumnSortMode.NotSortable
         Col1.ToolTipText = "ชื่อ Column ใน Database"
         'Column2 Title
-        Col2.DefaultCellStyle = Col2.DefaultCellStyle
         Col2.AutoSizeMode = DataGridViewAutoSizeColumnMode.AllCells
         Col2.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
         Col2.FillWeight = 150.0!
@@ -951,7 +950,7 @@ Public Class DialogProfile
         'add quantity and start address
         Dim firstAddress As Integer = -1
         Dim offsetB As Integer = 0
-        Dim qtyBytes As Integer = 0
+        Dim quantity As Integer = 0
         For r As Integer = 0 To grid.Rows.Count - 2
             Dim riaddr As Integer = 0
             Dim rvalt As String = grid.Rows(r).Cells(Col_ValT).Value
@@ -959,14 +958,14 @@ Public Class DialogProfile
             If Integer.TryParse(grid.Rows(r).Cells(Col_Addr).Value, riaddr) Then
                 If firstAddress < 0 Then
                     firstAddress = riaddr
-                    qtyBytes = rvaln
+                    quantity = rvaln
                 Else
                     'increase quantity if new address is incremented
                     Dim increment As Integer = (riaddr - firstAddress)
                     If increment > 0 Then
                         ' Quantity only grows with an address above the first one. Rows with an
                         ' unparsable address are skipped, and offsetB stays 0.
-                        qtyBytes = increment + rvaln + offsetB
+                        quantity = increment + rvaln + offsetB
                     End If
                 End If
             End If
@@ -982,7 +981,7 @@ Public Class DialogProfile
         For Each tb As TextBox In tab.Controls.OfType(Of TextBox)()
             Console.WriteLine("TextBox...{0}", tb.Name)
             If tb.Name.StartsWith("TbA") Then tb.Text = firstAddress.ToString
-            If tb.Name.StartsWith("TbQ") Then tb.Text = qtyBytes.ToString
+            If tb.Name.StartsWith("TbQ") Then tb.Text = quantity.ToString
         Next
     End Sub
 
