@@ -29,7 +29,7 @@ Public Class DialogConnection
 
         ' Update data format
         If (Not MyFunction.SetDataFormatToSerialSettings(CbFormat.Text.Trim, MySerialSettings)) Then
-            MyFunction.ShowError(String.Format("รูปแบบของ Data Format ไม่ถูกต้อง"))
+            MyFunction.ShowError("รูปแบบของ Data Format ไม่ถูกต้อง")
             Return
         End If
 

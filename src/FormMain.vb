@@ -336,7 +336,7 @@ Public Class FormMain
                 ' Names are the header plus the group index, for example "View2". The cell
                 ' handlers find the column kind with StartsWith.
                 Dim Key As String = ColHeader(i) & g.ToString
-                Dim col
+                Dim col As Integer
                 If i = Col_View Then
                     Dim chkColumn As New DataGridViewCheckBoxColumn With {
                         .Name = Key,
@@ -1335,7 +1335,7 @@ Public Class FormMain
     Private Sub SetGridViewValue(row As Integer, col As Integer, value As Object)
         If DataGridViewStatus.InvokeRequired Then
             Dim d As New InvokeWithDataGridViewValue(AddressOf SetGridViewValue)
-            [Invoke](d, New Object() {row, col, value})
+            Invoke(d, New Object() {row, col, value})
         Else
             ' A Color argument sets the cell background instead of its value.
             If TypeOf value Is Color Then

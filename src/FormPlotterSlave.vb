@@ -37,10 +37,10 @@ Public Class FormPlotterSlave
         n = DataGridResults.Columns.Add("Time", "Time")
         DataGridResults.Columns(n).Width = 80
         For i As UInt16 = 0 To Slave.length - 1
-            Dim txt = (Slave.address + i)
+            Dim addr = (Slave.address + i)
             ' Headers show the absolute register address, e.g. address 12 plus offset 3 gives
             ' "0015".
-            n = DataGridResults.Columns.Add("A" + txt.ToString, txt.ToString("0000"))
+            n = DataGridResults.Columns.Add("A" + addr.ToString, addr.ToString("0000"))
             DataGridResults.Columns(n).Width = 80
         Next
         '

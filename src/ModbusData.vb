@@ -11,7 +11,6 @@ Public Class ModbusData
     ''' changes both.
     ''' </summary>
     Public Function ShallowCopy() As ModbusData
-        Dim other As ModbusData = DirectCast(Me.MemberwiseClone(), ModbusData)
-        Return other
+        Return DirectCast(Me.MemberwiseClone(), ModbusData)
     End Function
 End Class

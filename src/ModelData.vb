@@ -23,9 +23,7 @@ Public Class ModelData
     ''' edit them without touching the original.
     ''' </summary>
     Public Function ShallowCopy() As ModelData
-
-        Dim other As ModelData = DirectCast(Me.MemberwiseClone(), ModelData)
-        Return other
+        Return DirectCast(Me.MemberwiseClone(), ModelData)
     End Function
 
 End Class

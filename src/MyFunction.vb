@@ -7,8 +7,8 @@ Module MyFunction
     Public Sub ShowError(ByVal err As String)
         MsgBox(err, MsgBoxStyle.Exclamation, "เกิดข้อผิดพลาด")
     End Sub
-    Public Sub ShowAlert(ByVal err As String)
-        MsgBox(err, MsgBoxStyle.Information, "แจ้งเตือน")
+    Public Sub ShowAlert(ByVal msg As String)
+        MsgBox(msg, MsgBoxStyle.Information, "แจ้งเตือน")
     End Sub
     ''' <summary>
     ''' Tells that writing the file failed and closes its writer. Closing flushes what is left,
